@@ -77,6 +77,7 @@ Partial Class satControl
         Me.SatOnButton = New System.Windows.Forms.Button
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip
         Me.ファイルToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.INIファイルのパスの変更ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.終了ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ContentsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -490,9 +491,14 @@ Partial Class satControl
         '
         'ファイルToolStripMenuItem
         '
-        Me.ファイルToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.終了ToolStripMenuItem})
+        Me.ファイルToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.INIファイルのパスの変更ToolStripMenuItem, Me.終了ToolStripMenuItem})
         Me.ファイルToolStripMenuItem.Name = "ファイルToolStripMenuItem"
         resources.ApplyResources(Me.ファイルToolStripMenuItem, "ファイルToolStripMenuItem")
+        '
+        'INIファイルのパスの変更ToolStripMenuItem
+        '
+        Me.INIファイルのパスの変更ToolStripMenuItem.Name = "INIファイルのパスの変更ToolStripMenuItem"
+        resources.ApplyResources(Me.INIファイルのパスの変更ToolStripMenuItem, "INIファイルのパスの変更ToolStripMenuItem")
         '
         '終了ToolStripMenuItem
         '
@@ -628,6 +634,7 @@ Partial Class satControl
     Public WithEvents SatOnButton As System.Windows.Forms.Button
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents ファイルToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents INIファイルのパスの変更ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 終了ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ContentsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

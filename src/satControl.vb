@@ -61,9 +61,7 @@ Public Class satControl
     ''' </summary>
     Dim satIniPass As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\BELVIZA\TALNETIA\SatData.ini"
 
-    Public Declare Ansi Function GetPrivateProfileString Lib "KERNEL32.DLL" Alias "GetPrivateProfileStringA" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefValue As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Public Declare Ansi Function timeGetTime Lib "winmm.dll" () As Integer
-    Public Declare Ansi Function WritePrivateProfileString Lib "KERNEL32.DLL" Alias "WritePrivateProfileStringA" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
 #End Region
 
 
@@ -124,6 +122,7 @@ Public Class satControl
         Dim Lloc As String
         Dim Strl As String
 
+        If My.Settings.satIniPass <> "" Then satIniPass = My.Settings.satIniPass
         '周波数中継用のRxバッファー数のセット
         Lloc = IniFileRead("Sat", "ComPort1", "", satIniPass)
         Strl = ""
@@ -1107,8 +1106,8 @@ Public Class satControl
                     TxdataC = "TO1"
                 Case "ToneOFF"
                     TxdataC = "TO0"
-                Case "Tone"                    'TS-790のトーン設定
-                    cmd = IniFileRead(satName, "Tone", "", satIniPass)
+                Case "Tone", "chTone"                    'TS-790のトーン設定
+                    cmd = IniFileRead(satName, If(Command = "chTone", "SatOn", "Tone"), "", satIniPass)
                     ' Int drops any fraction. The tone is sent as the 1-based, two-digit position
                     ' of the first ListBox1 item that starts with this text. An unmatched value
                     ' falls back to 01.
@@ -1119,8 +1118,6 @@ Public Class satControl
                     Else
                         cmd = "01"
                     End If
-                    TxdataC = "TN" & cmd
-                Case "chTone"                    'TS-790のトーン設定
                     TxdataC = "TN" & cmd
                 Case "MAINFREQ"
                     cmd = IniFileRead(satName, "Downlink", "", satIniPass)
@@ -1350,8 +1347,8 @@ Public Class satControl
                             mainFreq = mainFreq & Hex(Rxdata(i))
                         End If
                     Next
+                    mainFreq = CInt(mainFreq)
                 End If
-                mainFreq = CInt(mainFreq)
             Catch ex As Exception
                 MsgBox("受信周波数が取得できません。", vbCritical)
                 FreqButton.PerformClick()
@@ -1578,7 +1575,7 @@ Public Class satControl
     End Sub
 
 #Region "INIファイル格納パスの変更"
-    Private Sub INIファイルのパスの変更ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub INIファイルのパスの変更ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles INIファイルのパスの変更ToolStripMenuItem.Click
         Dim pflg As Integer
         Dim ret As MsgBoxResult
         Dim openFileDialog1 = New OpenFileDialog()
@@ -1596,6 +1593,7 @@ Public Class satControl
             If openFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 '選択されたファイル名を設定する
                 satIniPass = openFileDialog1.FileName
+                My.Settings.satIniPass = satIniPass
                 My.Settings.Save() 'ユーザー設定の保存
                 pflg = 1
             Else
