@@ -316,11 +316,11 @@ Public Class satControl
                     End If
             End Select
 
-            ' Sending is gated on the receive frequency only; the uplink is resent together with
-            ' it, never alone.
+            ' Sending is gated on the receive frequency, and in variable receive, where Text8 stays
+            ' at mainFreq, on the uplink as well.
             If Mode <> "Beacon" Then
                 '無線機関連
-                If Math.Abs(oldText8 - CInt(Text8.Text)) > changeT Then
+                If Math.Abs(oldText8 - CInt(Text8.Text)) > changeT Or (flgVarRxMode And Math.Abs(oldText9 - CInt(Text9.Text)) > changeT) Then
                     '周波数超過
                     If Text9.Text <> "不明" Then
                         ' At or above 144 MHz the uplink goes to radio 1 on its SUB side; below

@@ -51,7 +51,7 @@ Public Class Radio
         unlockpt(master)
         Dim pts As String = Runtime.InteropServices.Marshal.PtrToStringAnsi(ptsname(master))
         slave = open(pts, 2)                                    'スレーブを開いたままにして、相手が閉じても読めるようにする
-        IO.File.Delete(PortName)
+        If (New IO.FileInfo(PortName).Attributes And IO.FileAttributes.ReparsePoint) <> 0 Then IO.File.Delete(PortName) '前のリンクだけを消す
         Dim ln As New Diagnostics.ProcessStartInfo("ln", "-s " & pts & " " & PortName) With {.UseShellExecute = False}
         Diagnostics.Process.Start(ln).WaitForExit()
         Print("開始 " & PortName & " -> " & pts)
