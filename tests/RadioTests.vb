@@ -174,6 +174,11 @@ Public Class RadioTests
             h.Track("AO-07", "-3000", "10")
             h.Wait(1500)
             Assert.Equal({145900000 - CLng(f.Text6.Text), 29450000 + CLng(f.Text7.Text)}, {r1.Freq(1), r2.Freq(0)})
+            f.WorkButton.PerformClick()
+            f.FixTxButton.PerformClick()
+            h.Track("AO-07", "-1000", "10")
+            h.Wait(1500)
+            Assert.InRange(r2.Freq(0), 29440000L, 29460000L)
             Assert.Empty(h.Messages.GetRange(1, h.Messages.Count - 1))
 
             h.Answers.Enqueue(DialogResult.Yes)
