@@ -40,6 +40,14 @@ Public Class Harness
         Return Form
     End Function
 
+    'フォームを開き、CI-V と FREQ を押す
+    Public Function OpenTuned() As satControl
+        Open()
+        Form.CIVButton.PerformClick()
+        Form.FreqButton.PerformClick()
+        Return Form
+    End Function
+
     'メッセージ ループを回しながら待つ (Timer1 は1秒ごと)
     Public Sub Wait(ByVal ms As Integer)
         Dim sw As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
