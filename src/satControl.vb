@@ -330,7 +330,7 @@ Public Class satControl
                             MakeData("SUB")
                             MakeData("fSUB")
                         Else
-                            MakeData2("fMAIN")
+                            MakeData2("fSUB")
                         End If
                         '表示ボックスに表示
                         oldText9 = CInt(Text9.Text)
@@ -459,9 +459,9 @@ Public Class satControl
             Text4.Text = IniFileRead(satName, "Downlink2", "", satIniPass)
             If FlgFreq = True Then FreqButton.PerformClick()
         ElseIf Mode = "FM" Then
-            ' FM adds the Plus/Minus total in Text10 to the uplink.
-            Text3.Text = Int(IniFileRead(satName, "Uplink", "", satIniPass)) + Int(Text10.Text)
-            Text4.Text = Int(IniFileRead(satName, "Downlink", "", satIniPass))
+            ' FM adds the Plus/Minus total in Text10 to the downlink, which Plus/Minus step in FM.
+            Text3.Text = Int(IniFileRead(satName, "Uplink", "", satIniPass))
+            Text4.Text = Int(IniFileRead(satName, "Downlink", "", satIniPass)) + Int(Text10.Text)
             If FlgFreq = True Then FreqButton.PerformClick()
         End If
 
@@ -851,6 +851,7 @@ Public Class satControl
             End If
         Catch ex As Exception
             MsgBox("ポートが開けません", vbCritical)
+            FlgCIV = SerialPort1.IsOpen
         End Try
     End Sub
 #End Region
@@ -1266,10 +1267,13 @@ Public Class satControl
                     cmd = IniFileRead(satName, "Beacon", "", satIniPass)
                 Case "fMAIN"
                     cmd = Text8.Text.ToString
+                Case "fSUB"
+                    cmd = Text9.Text.ToString
             End Select
 
 
-            If Command = "MAINFREQ" Or Command = "Beacon" Or Command = "MAINFREQ2" Or Command = "fMAIN" Then
+            If Command = "MAINFREQ" Or Command = "Beacon" Or Command = "MAINFREQ2" Or Command = "fMAIN" Or Command = "fSUB" Then
+                cmd = Format(CLng(cmd), "000000000")
                 Txdata(4) = &H5
                 Txdata(5) = "&H" & CByte(Mid(cmd, 8, 2))
                 Txdata(6) = "&H" & CByte(Mid(cmd, 6, 2))
@@ -1376,11 +1380,13 @@ Public Class satControl
                     cmd = IniFileRead(satName, "Beacon", "", satIniPass)
                 Case "fMAIN"
                     cmd = Text8.Text.ToString
+                Case "fSUB"
+                    cmd = Text9.Text.ToString
 
             End Select
 
-            If Command = "MAINFREQ" Or Command = "Beacon" Or Command = "MAINFREQ2" Or Command = "fMAIN" Then
-                TxdataC = "FA00" & cmd
+            If Command = "MAINFREQ" Or Command = "Beacon" Or Command = "MAINFREQ2" Or Command = "fMAIN" Or Command = "fSUB" Then
+                TxdataC = "FA00" & Format(CLng(cmd), "000000000")
             End If
 
             Try
@@ -1471,7 +1477,7 @@ Public Class satControl
     Private Sub PulusButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PulusButton.Click
         If Mode = "FM" Or Mode = "FM2" Then
             ' FM steps the downlink by 1 kHz; other modes step the uplink by 100 Hz. Text10 keeps
-            ' the running total, which the FM choice adds to the uplink when reselected.
+            ' the running total, which the FM choice adds to the downlink when reselected.
             Text10.Text = Int(Text10.Text) + 1000
             Text4.Text = Int(Text4.Text) + 1000
         Else

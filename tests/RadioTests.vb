@@ -183,6 +183,24 @@ Public Class RadioTests
     End Sub
 
     <Fact>
+    Public Sub SecondRadioTakesPlainHfFrequenciesAndTheUplinkBelow144MHz()
+        Using h As New Harness("RS-12", vbCrLf & "[RS-12]" & vbCrLf & "Uplink=21210000" & vbCrLf & "Downlink=29410000" & vbCrLf & "Mode=SSB" & vbCrLf & "Transponder=NOR" & vbCrLf)
+            h.Radio("IC-910", "/dev/ttyUSB0", 145900000, 435000000)
+            Dim r2 As Global.Radio.Radio = h.Radio("IC-756", "/dev/ttyUSB1", 29400000, 0)
+            Dim f As satControl = h.Open()
+            f.Trx2ComboBox.SelectedItem = "IC-756"
+            f.StartButton.PerformClick()
+            f.CIVButton.PerformClick()
+            f.FreqButton.PerformClick()
+            Assert.Equal(29410000L, r2.Freq(0))
+            f.WorkButton.PerformClick()
+            h.Wait(1500)
+            Assert.Contains(r2.Log, Function(l) l.Contains("MAIN 21210000 "))
+            Assert.Empty(h.Messages)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ToneButtonsSendSatOnAndQsoTones()
         Using h As New Harness("SO-50")
             Dim r As Global.Radio.Radio = h.Radio("IC-910", "/dev/ttyUSB0", 436795000, 145850000)
