@@ -259,7 +259,7 @@ Public Class satControl
                     ' Fixed transmit: the uplink is the plain transponder mapping of mainFreq with
                     ' no Doppler. The receiver takes both shifts instead, the downlink shift minus
                     ' the uplink shift.
-                    Text8.Text = Format(Int(mainFreq) + Int(Text7.Text) - Int(Text6.Text), "000000000")
+                    Text8.Text = Int(mainFreq) + Int(Text7.Text) - Int(Text6.Text)
                     If modeTP = "REV" Then
                         ' Inverting transponder: uplink = Uplink + Downlink − receive. With Uplink
                         ' 435,800,000, Downlink 145,950,000 and mainFreq 145,960,000 the uplink is
@@ -291,7 +291,7 @@ Public Class satControl
                 End If
             ElseIf Mode = "Beacon" Then
                 ' Beacon mode tunes only the receiver. Text9 shows dashes and no uplink is sent.
-                Text8.Text = Format(Int(Text2.Text) + Int(Text7.Text), "000000000")
+                Text8.Text = Int(Text2.Text) + Int(Text7.Text)
                 Text9.Text = "-----"
             Else
                 ' FM and other modes use fixed channel frequencies, each corrected on its own
