@@ -729,7 +729,7 @@ Public Class satControl
                     End If
                     ' Compares the first two digits of the frequency just read with those of the
                     ' target, e.g. "43" against "14", and sends MS when they differ.
-                    If Int((Strings.Left(mainFreq, 2))) <> Int((Strings.Left(CStr(CInt(Text4.Text)), 2))) Then
+                    If Int(Strings.Left(mainFreq, 2)) <> Int(Strings.Left(CStr(CInt(Text4.Text)), 2)) Then
                         MakeData("MS")
                     End If
                 End If
@@ -754,7 +754,7 @@ Public Class satControl
                         FreqButton.PerformClick()
                         Exit Sub
                     End If
-                    If Int((Strings.Left(mainFreq, 2))) <> Int((Strings.Left(CStr(CInt(Text3.Text)), 2))) Then
+                    If Int(Strings.Left(mainFreq, 2)) <> Int(Strings.Left(CStr(CInt(Text3.Text)), 2)) Then
                         MakeData("MS")
                     End If
                 End If
@@ -868,7 +868,6 @@ Public Class satControl
         ' mainFreq. Returns 0 when done, 1 when the port buffers could not be cleared, 2 when the
         ' write or read failed. Callers treat any nonzero result as an abort.
         Dim cmd As String = ""
-        Dim cc As String = ""
         Dim num As Integer
         Dim j As Integer
 
@@ -975,9 +974,9 @@ Public Class satControl
                 Case "Beacon"
                     cmd = IniFileRead(satName, "Beacon", "", satIniPass)
                 Case "fMAIN"
-                    cmd = Text8.Text.ToString
+                    cmd = Text8.Text
                 Case "fSUB"
-                    cmd = Text9.Text.ToString
+                    cmd = Text9.Text
             End Select
 
 
@@ -994,7 +993,7 @@ Public Class satControl
                 Txdata(7) = "&H" & CByte(Mid(cmd, 4, 2))
                 Txdata(8) = "&H" & CByte(Mid(cmd, 2, 2))
                 Txdata(9) = "&H" & CByte(Mid(cmd, 1, 1))
-                Txdata(10) = CByte(&HFD)
+                Txdata(10) = &HFD
                 dataNumber = 11
             ElseIf Command = "Tone" Or Command = "chTone" Then
                 Txdata(4) = &H1B
@@ -1112,7 +1111,7 @@ Public Class satControl
                     ' Int drops any fraction. The tone is sent as the 1-based, two-digit position
                     ' of the first ListBox1 item that starts with this text. An unmatched value
                     ' falls back to 01.
-                    cmd = CInt(Int(cmd))
+                    cmd = Int(cmd)
                     j = ListBox1.FindString(cmd)
                     If j <> -1 Then
                         cmd = Format(j + 1, "00")
@@ -1131,9 +1130,9 @@ Public Class satControl
                 Case "Beacon"
                     cmd = IniFileRead(satName, "Beacon", "", satIniPass)
                 Case "fMAIN"
-                    cmd = Text8.Text.ToString
+                    cmd = Text8.Text
                 Case "fSUB"
-                    cmd = Text9.Text.ToString
+                    cmd = Text9.Text
 
             End Select
 
@@ -1197,7 +1196,6 @@ Public Class satControl
     '第2のシリアルポートによるデータ送受信
     Private Function MakeData2(ByVal Command As String) As Integer
         Dim cmd As String = ""
-        Dim cc As String = ""
         Dim num As Integer
 
 
@@ -1266,9 +1264,9 @@ Public Class satControl
                 Case "Beacon"
                     cmd = IniFileRead(satName, "Beacon", "", satIniPass)
                 Case "fMAIN"
-                    cmd = Text8.Text.ToString
+                    cmd = Text8.Text
                 Case "fSUB"
-                    cmd = Text9.Text.ToString
+                    cmd = Text9.Text
             End Select
 
 
@@ -1280,7 +1278,7 @@ Public Class satControl
                 Txdata(7) = "&H" & CByte(Mid(cmd, 4, 2))
                 Txdata(8) = "&H" & CByte(Mid(cmd, 2, 2))
                 Txdata(9) = "&H" & CByte(Mid(cmd, 1, 1))
-                Txdata(10) = CByte(&HFD)
+                Txdata(10) = &HFD
                 dataNumber = 11
             ElseIf Command = "Tone" Or Command = "chTone" Then
                 Txdata(4) = &H1B
@@ -1379,9 +1377,9 @@ Public Class satControl
                 Case "Beacon"
                     cmd = IniFileRead(satName, "Beacon", "", satIniPass)
                 Case "fMAIN"
-                    cmd = Text8.Text.ToString
+                    cmd = Text8.Text
                 Case "fSUB"
-                    cmd = Text9.Text.ToString
+                    cmd = Text9.Text
 
             End Select
 
