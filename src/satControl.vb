@@ -79,7 +79,7 @@ Public Class satControl
     End Sub
 
 
-    Private Sub IC910Control_FormClosing(ByVal sender As System.Object,
+    Private Sub satControl_FormClosing(ByVal sender As System.Object,
                                          ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim P As System.Drawing.Point
 
@@ -115,17 +115,17 @@ Public Class satControl
     End Sub
 
 
-    Private Sub IC910Control_Load(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Load
+    Private Sub satControl_Load(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles MyBase.Load
         Dim myPortName As String                            'コントロールしている科目(1)
         Dim Flagcom As Boolean = False                      '初期設定用のフラグ
         Dim P As New System.Drawing.Point                   'フォームの表示位置
-        Dim Lloc As String
-        Dim Strl As String
+        Dim savedPortName As String
+        Dim com2PortName As String
 
         If My.Settings.satIniPass <> "" Then satIniPass = My.Settings.satIniPass
         '周波数中継用のRxバッファー数のセット
-        Lloc = IniFileRead("Sat", "ComPort1", "", satIniPass)
-        Strl = ""
+        savedPortName = IniFileRead("Sat", "ComPort1", "", satIniPass)
+        com2PortName = ""
         i = 0
         While i <= 32
             Rxdata(i) = 0
@@ -137,16 +137,16 @@ Public Class satControl
             ComboBox1.Items.Add(myPortName)
             ' A saved port is restored only if it still exists; otherwise the first listed port is
             ' selected.
-            If Lloc.Length > 0 Then
-                If myPortName = Lloc Then
+            If savedPortName.Length > 0 Then
+                If myPortName = savedPortName Then
                     Flagcom = True                          '一致していればコントロールしている科目の初期設定は不要
                 End If
             End If
         Next
         ComboBox1.Sorted = True
         If Flagcom Then
-            SerialPort1.PortName = Lloc
-            ComboBox1.Text = Lloc
+            SerialPort1.PortName = savedPortName
+            ComboBox1.Text = savedPortName
         Else
             If ComboBox1.Items.Count > 0 Then ComboBox1.SelectedIndex = 0
         End If
@@ -180,20 +180,20 @@ Public Class satControl
 
 
         '２つめのシリアルポート関連
-        Lloc = IniFileRead("Sat", "ComPort2", "", satIniPass)
+        savedPortName = IniFileRead("Sat", "ComPort2", "", satIniPass)
         Flagcom = False                         '初期設定用のフラグ
         '科目を取得
-        For Each Strl In My.Computer.Ports.SerialPortNames
-            Com2ComboBox.Items.Add(Strl)
-            If Lloc.Length > 0 Then
-                If Strl = Lloc Then
+        For Each com2PortName In My.Computer.Ports.SerialPortNames
+            Com2ComboBox.Items.Add(com2PortName)
+            If savedPortName.Length > 0 Then
+                If com2PortName = savedPortName Then
                     Flagcom = True                          '一致していればコントロールしている科目の初期設定は不要
                 End If
             End If
         Next
         If Flagcom = True Then
-            SerialPort2.PortName = Lloc
-            Com2ComboBox.Text = Lloc
+            SerialPort2.PortName = savedPortName
+            Com2ComboBox.Text = savedPortName
         Else
             If Com2ComboBox.Items.Count > 0 Then Com2ComboBox.SelectedIndex = 0
         End If
@@ -868,7 +868,7 @@ Public Class satControl
         ' mainFreq. Returns 0 when done, 1 when the port buffers could not be cleared, 2 when the
         ' write or read failed. Callers treat any nonzero result as an abort.
         Dim cmd As String = ""
-        Dim num As Integer
+        Dim frameLength As Integer
         Dim j As Integer
 
         ' Bytes 0 to 3 are a fixed header, the command starts at index 4, and &HFD ends every
@@ -1017,10 +1017,10 @@ Public Class satControl
                 Return 1
             End Try
 
-            ' num keeps the length of the outgoing frame before dataNumber becomes the read
+            ' frameLength keeps the outgoing frame's length before dataNumber becomes the read
             ' length. Only the &H3 frame reads a reply, so the +6 on the other frames is never
             ' used for a read.
-            num = dataNumber
+            frameLength = dataNumber
             If Txdata(4) = &H3 Then
                 dataNumber = dataNumber + 11
             Else
@@ -1031,7 +1031,7 @@ Public Class satControl
             Timer1.Enabled = False
             Try
                 If SerialPort1.IsOpen Then
-                    For i = 0 To num - 1
+                    For i = 0 To frameLength - 1
                         SerialPort1.Write(Txdata, i, 1)
                     Next i
                 End If
@@ -1196,7 +1196,7 @@ Public Class satControl
     '第2のシリアルポートによるデータ送受信
     Private Function MakeData2(ByVal Command As String) As Integer
         Dim cmd As String = ""
-        Dim num As Integer
+        Dim frameLength As Integer
 
 
         ' Only the IC-756 names and K-3/TS-940 are handled. Any other Trx2Name sends nothing and
@@ -1300,7 +1300,7 @@ Public Class satControl
                 Return 1
             End Try
 
-            num = dataNumber
+            frameLength = dataNumber
             If Txdata(4) = &H3 Then
                 dataNumber = dataNumber + 11
             Else
@@ -1311,7 +1311,7 @@ Public Class satControl
             Timer1.Enabled = False
             Try
                 If SerialPort2.IsOpen Then
-                    For i = 0 To num - 1
+                    For i = 0 To frameLength - 1
                         SerialPort2.Write(Txdata, i, 1)
                     Next i
                 End If
